@@ -63,10 +63,10 @@ Public Class Town
     ''' <param name="x">X vstupního místa.</param>
     ''' <param name="y">Y vstupního místa.</param>
     Public Function MeasureLength(x As Integer, y As Integer) As Double
-        Dim a As Double = Math.Pow(CDbl(Location.X - x), 2)
-        Dim b As Double = Math.Pow(CDbl(Location.Y - y), 2)
+        Dim a As Double = Math.Pow(Location.X - x, 2)
+        Dim b As Double = Math.Pow(Location.Y - y, 2)
         ' The scale is 256 map units to 395 km, so an offset of 3 and 4 gives 5 units, about 7.71
         ' km.
-        Return (Math.Sqrt(a + b) / 256 * 395)
+        Return Math.Sqrt(a + b) / 256 * 395
     End Function
 End Class
