@@ -7,9 +7,11 @@ Module Program
     ''' </summary>
     Sub Main(args As String())
         Dim items As Town() = Town.LoadTown(args(0)).ToArray()
+        Dim x As Integer = CInt(args(1))
+        Dim y As Integer = CInt(args(2))
         Dim keys(items.Length - 1) As Double
         For i As Integer = 0 To items.Length - 1
-            keys(i) = items(i).MeasureLength(CInt(args(1)), CInt(args(2)))
+            keys(i) = items(i).MeasureLength(x, y)
         Next
         Array.Sort(keys, items, New LengthComparer())
         For i As Integer = 0 To items.Length - 1
